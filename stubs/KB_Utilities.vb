@@ -19,13 +19,16 @@ Namespace KB_Utilities
         Private Const msKBLINKIDFILE As String = "KB_LinkID.xml"
 
         ''' <summary>
-        ''' The names of the product folders under the KB server's Docs folder.
+        ''' The names of the product folders under the KB server's Docs folder, in name order.
         ''' </summary>
         Public Function GetAvailableProducts() As Collection
             Dim colProducts As New Collection
-            Dim oFolder As System.IO.DirectoryInfo
-            For Each oFolder In New System.IO.DirectoryInfo(New CRegistry().GetKBServer & msDOCSLASH).GetDirectories()
-                colProducts.Add(oFolder.Name)
+            Dim astrProducts() As String
+            Dim strProduct As String
+            astrProducts = System.IO.Directory.GetDirectories(New CRegistry().GetKBServer & msDOCSLASH)
+            Array.Sort(astrProducts)
+            For Each strProduct In astrProducts
+                colProducts.Add(System.IO.Path.GetFileName(strProduct))
             Next
             Return colProducts
         End Function
