@@ -52,7 +52,8 @@ Namespace KB_Utilities
                     xmlDoc = New System.Xml.XmlDocument
                     xmlDoc.Load(strFile)
                     bChanged = False
-                    For Each xmlNode In xmlDoc.SelectNodes("LINKS/IBD/ID")
+                    ' A copy of the list, since a SelectNodes result is undefined once the document changes.
+                    For Each xmlNode In xmlDoc.SelectNodes("LINKS/IBD/ID").Cast(Of System.Xml.XmlNode).ToArray()
                         xmlLinkID = xmlNode.SelectSingleNode("LinkID")
                         If Not xmlLinkID Is Nothing AndAlso oTasks.mstrReplaceSpecialCharecters(Trim(xmlLinkID.InnerText)) = strLinkID Then
                             xmlNode.ParentNode.RemoveChild(xmlNode)
