@@ -37,9 +37,9 @@ Public Class frmIndexMgr
             Me.Text = IndexManagerConstants.LoadString(107)
             Me.cmdSearch.Text = IndexManagerConstants.LoadString(103)
             Me.cmdReload.Text = IndexManagerConstants.LoadString(104)
-            Me.lblFullLink.Name = IndexManagerConstants.LoadString(105)
-            Me.lblFileName.Name = IndexManagerConstants.LoadString(106)
-            Me.lblLinkID.Name = IndexManagerConstants.LoadString(108)
+            Me.lblFullLink.Text = IndexManagerConstants.LoadString(105)
+            Me.lblFileName.Text = IndexManagerConstants.LoadString(106)
+            Me.lblLinkID.Text = IndexManagerConstants.LoadString(108)
 
             miSelectedRow = -1   'ensuring that when a new row is selected the original row's colors are changed back
             ' Clear removes the columns too. PopulateGrid adds them back.
