@@ -111,6 +111,11 @@ Public Class frmIndexMgr
                     XmlNodeL = xmlDoc.SelectNodes("LINKS/IBD/ID")
                     For iCounter = 0 To XmlNodeL.Count - 1
                         With XmlNodeL.Item(iCounter)
+                            ' Each ID starts empty, so a missing child takes no value from the
+                            ' previous ID.
+                            strLinkID = Nothing
+                            strFullLink = Nothing
+                            strFilename = Nothing
                             For Each xmlNode In .ChildNodes
                                 If (xmlNode.Name = msLINKID) Then
                                     strLinkID = Trim(xmlNode.InnerText)
