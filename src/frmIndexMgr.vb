@@ -34,12 +34,12 @@ Public Class frmIndexMgr
     Private Sub frmIndexMgr_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim astrLinkIDData() As String
         Try
-            Me.Text = IndexManagerConstants.LoadString(107)
-            Me.cmdSearch.Text = IndexManagerConstants.LoadString(103)
-            Me.cmdReload.Text = IndexManagerConstants.LoadString(104)
-            Me.lblFullLink.Text = IndexManagerConstants.LoadString(105)
-            Me.lblFileName.Text = IndexManagerConstants.LoadString(106)
-            Me.lblLinkID.Text = IndexManagerConstants.LoadString(108)
+            Me.Text = IndexManagerConstants.LoadString(gID_FORM_CAPTION)
+            Me.cmdSearch.Text = IndexManagerConstants.LoadString(gID_SEARCH)
+            Me.cmdReload.Text = IndexManagerConstants.LoadString(gID_RELOAD)
+            Me.lblFullLink.Text = IndexManagerConstants.LoadString(gID_LABEL_FULLLINK)
+            Me.lblFileName.Text = IndexManagerConstants.LoadString(gID_LABEL_FILEPATH)
+            Me.lblLinkID.Text = IndexManagerConstants.LoadString(gID_ENTERLINKID)
 
             miSelectedRow = -1   'ensuring that when a new row is selected the original row's colors are changed back
             ' Clear removes the columns too. PopulateGrid adds them back.
@@ -52,7 +52,7 @@ Public Class frmIndexMgr
                 If UBound(astrLinkIDData) > 0 Then
                     PopulateGrid(astrLinkIDData)
                 Else
-                    MsgBox(IndexManagerConstants.LoadString(101), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
+                    MsgBox(IndexManagerConstants.LoadString(gID_NO_LINKID), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
                 End If
             End If
         Catch ex As Exception
@@ -213,7 +213,7 @@ Public Class frmIndexMgr
                             ' check uses the trimmed path.
                             Me.wbFileContentArea.Navigate(aItems(2))
                         Else
-                            Me.wbFileContentArea.Navigate("about:blank")
+                            Me.wbFileContentArea.Navigate(gDRCKB_BLANKFILE)
                         End If
                         ' The first row is highlighted by hand and recorded in miSelectedRow, so
                         ' the next click or search can reset its colours.
@@ -271,8 +271,8 @@ Public Class frmIndexMgr
             If System.IO.File.Exists(mstrLinkIDFile) Then
                 Me.wbFileContentArea.Navigate(strLinkFile)
             Else
-                Me.wbFileContentArea.Navigate("about:blank")
-                MsgBox(IndexManagerConstants.LoadString(102), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
+                Me.wbFileContentArea.Navigate(gDRCKB_BLANKFILE)
+                MsgBox(IndexManagerConstants.LoadString(gID_NO_FILE), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
             End If
 
         Catch ex As Exception
@@ -335,7 +335,7 @@ Public Class frmIndexMgr
                 If UBound(stArray) > 0 Then
                     PopulateGrid(stArray)
                 Else
-                    MsgBox(IndexManagerConstants.LoadString(101), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
+                    MsgBox(IndexManagerConstants.LoadString(gID_NO_LINKID), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
                 End If
             End If
         Catch ex As Exception
@@ -362,7 +362,7 @@ Public Class frmIndexMgr
                     If System.IO.File.Exists(CStr(Split(Trim(LViewReport.Items(iLoop).SubItems(2).Text), "#", -1, CompareMethod.Text).GetValue(0))) Then
                         Me.wbFileContentArea.Navigate(Trim(LViewReport.Items(iLoop).SubItems(2).Text))
                     Else
-                        Me.wbFileContentArea.Navigate("about:blank")
+                        Me.wbFileContentArea.Navigate(gDRCKB_BLANKFILE)
                     End If
                     ' Resets the colours of the row highlighted before, then highlights the found
                     ' row.
@@ -382,7 +382,7 @@ Public Class frmIndexMgr
             ' with the ID in front.
             If Not bExactIDFound Or lblFullLinkText Is Nothing Or lblFileNameText Is Nothing Then
                 Me.txtLinkID.Text = Nothing
-                MsgBox(strLinkID & "-" & IndexManagerConstants.LoadString(101))
+                MsgBox(strLinkID & "-" & IndexManagerConstants.LoadString(gID_NO_LINKID))
             End If
         Catch ex As Exception
             MsgBox("IBLIndexManager - frmIndexMgr::FocustoLink : " & ex.Message)
