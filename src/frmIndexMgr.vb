@@ -101,7 +101,7 @@ Public Class frmIndexMgr
             ' Collection indexes are 1-based.
             For iProducts = 1 To colAvailableProducts.Count
                 strKBLinkIDFile = strServer & msDOCSLASH _
-                                    & colAvailableProducts.Item(iProducts) & "\" & "KB_LinkID.xml"
+                                    & colAvailableProducts.Item(iProducts) & msSLASH & msKBLINKIDFILE
                 ' A product without a link file is skipped silently.
                 If (System.IO.File.Exists(strKBLinkIDFile)) Then
                     xmlDoc = New System.Xml.XmlDocument
