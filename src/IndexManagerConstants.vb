@@ -23,8 +23,7 @@ Module IndexManagerConstants
             Dim mRM As New Resources.ResourceManager("KB_IBLIndexMgr.ProjectResources", Reflection.Assembly.GetExecutingAssembly())
             ' Keys are the ID's decimal text, so 105 looks up "105"; a missing key returns
             ' Nothing.
-            Dim strString As String = mRM.GetString(CStr(iResorceID))
-            Return strString
+            Return mRM.GetString(CStr(iResorceID))
 
         Catch ex As Exception
 

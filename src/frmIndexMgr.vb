@@ -165,7 +165,7 @@ Public Class frmIndexMgr
         Me.lblFileNameText.Text = Nothing
         ' Columns are added on every call, so the list must be cleared, which also removes
         ' columns, before PopulateGrid runs again.
-        Me.LViewReport.Columns.Add(CStr(msLINKID), 162, HorizontalAlignment.Left)
+        Me.LViewReport.Columns.Add(msLINKID, 162, HorizontalAlignment.Left)
         ' Width 1 keeps these columns practically out of view while still holding SubItems(1) and
         ' SubItems(2).
         Me.LViewReport.Columns.Add("Fulllink", 1, HorizontalAlignment.Left)
@@ -292,20 +292,16 @@ Public Class frmIndexMgr
     End Sub
     Private Sub smnuLinkID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles smnuLinkID.Click
         Try
-            Dim strCol As String
             'copy selected LinkID to Clipboard
-            strCol = Trim(Me.LViewReport.SelectedItems(0).Text)
-            Clipboard.SetDataObject(strCol)
+            Clipboard.SetDataObject(Trim(Me.LViewReport.SelectedItems(0).Text))
         Catch ex As Exception
             MsgBox("IBLIndexManager - frmIndexMgr::smnuLinkID_Click : " & ex.Message)
         End Try
     End Sub
     Private Sub smnuIBSID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles smnuIBSID.Click
         Try
-            Dim strCol As String
             'copy selected LinkID to Clipboard
-            strCol = "<IBS><" & Trim(Me.LViewReport.SelectedItems(0).Text) & "></IBS>"
-            Clipboard.SetDataObject(strCol)
+            Clipboard.SetDataObject("<IBS><" & Trim(Me.LViewReport.SelectedItems(0).Text) & "></IBS>")
         Catch ex As Exception
             MsgBox("IBLIndexManager - frmIndexMgr::smnuIBSID_Click : " & ex.Message)
         End Try
@@ -359,7 +355,7 @@ Public Class frmIndexMgr
                     LViewReport.Items(iLoop).BackColor = System.Drawing.Color.LightCyan
                     ' This check keeps the text before the first "#", whereas the click handler
                     ' cuts at the last one.
-                    If System.IO.File.Exists(CStr(Split(Trim(LViewReport.Items(iLoop).SubItems(2).Text), "#", -1, CompareMethod.Text).GetValue(0))) Then
+                    If System.IO.File.Exists(Split(Trim(LViewReport.Items(iLoop).SubItems(2).Text), "#", -1, CompareMethod.Text)(0)) Then
                         Me.wbFileContentArea.Navigate(Trim(LViewReport.Items(iLoop).SubItems(2).Text))
                     Else
                         Me.wbFileContentArea.Navigate(gDRCKB_BLANKFILE)
