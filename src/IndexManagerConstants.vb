@@ -20,10 +20,10 @@ Module IndexManagerConstants
 
         Try
 
-            Dim mRM As New Resources.ResourceManager("KB_IBLIndexMgr.ProjectResources", Reflection.Assembly.GetExecutingAssembly())
+            Dim oResourceManager As New Resources.ResourceManager("KB_IBLIndexMgr.ProjectResources", Reflection.Assembly.GetExecutingAssembly())
             ' Keys are the ID's decimal text, so 105 looks up "105"; a missing key returns
             ' Nothing.
-            Return mRM.GetString(CStr(iResorceID))
+            Return oResourceManager.GetString(CStr(iResorceID))
 
         Catch ex As Exception
 

@@ -315,7 +315,7 @@ Public Class frmIndexMgr
         End Try
     End Sub
     Private Sub cmdReload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdReload.Click
-        Dim stArray() As String
+        Dim astrLinkIDData() As String
         Try
             ' Clearing first stops PopulateGrid from adding a second set of columns.
             Me.LViewReport.Clear()
@@ -326,10 +326,10 @@ Public Class frmIndexMgr
             Me.txtLinkID.Text = Nothing
             Me.lblFullLinkText.Text = Nothing
             Me.lblFileNameText.Text = Nothing
-            stArray = ReadLinkIDfile()
-            If Not stArray Is Nothing Then
-                If UBound(stArray) > 0 Then
-                    PopulateGrid(stArray)
+            astrLinkIDData = ReadLinkIDfile()
+            If Not astrLinkIDData Is Nothing Then
+                If UBound(astrLinkIDData) > 0 Then
+                    PopulateGrid(astrLinkIDData)
                 Else
                     MsgBox(IndexManagerConstants.LoadString(gID_NO_LINKID), CType(MsgBoxStyle.OKOnly + MsgBoxStyle.Critical, MsgBoxStyle))
                 End If
@@ -386,14 +386,14 @@ Public Class frmIndexMgr
 
     End Sub
     Private Sub smnuDeleteID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles smnuDeleteID.Click
-        Dim mstrLinkID As String
-        Dim oKB_Utilities As KB_Utilities.CKBContentRepositories
+        Dim strLinkID As String
+        Dim oKBContentRepositories As KB_Utilities.CKBContentRepositories
         Try
-            oKB_Utilities = New KB_Utilities.CKBContentRepositories
+            oKBContentRepositories = New KB_Utilities.CKBContentRepositories
             'get the selected LinkID
-            mstrLinkID = Trim(Me.LViewReport.SelectedItems(0).Text)
+            strLinkID = Trim(Me.LViewReport.SelectedItems(0).Text)
             'delete that LinkID in the XML file in the doc folder in the content repository
-            oKB_Utilities.DeleteLinkID(mstrLinkID)
+            oKBContentRepositories.DeleteLinkID(strLinkID)
             'reload the grid
             Me.cmdReload_Click(Nothing, Nothing)
         Catch ex As Exception
